@@ -179,6 +179,13 @@ Public Class FrmConfiguracionTests
         Assert.That(Stored().ItemArray, [Is].EqualTo({1, "SQL", "SRV", "BD", "usr", "pw", "N", "1", "0", "0", "1"}))
     End Sub
 
+    <Test>
+    Public Sub Guardar_WithoutDatabase_ShowsTheError()
+        File.Delete("FacturaElectronica/CONFIGURACION.MDB")
+        Show()
+        Assert.That(Answer(AddressOf Form.BtnGuardar.PerformClick), [Is].Not.Empty.And.Not.EqualTo("Guardado exitoso!!"))
+    End Sub
+
     <TestCase(0, "El nombre del servidor debe ser un valor diferente a no aplica!!")>
     <TestCase(1, "El nombre de la base de datos debe ser un valor diferente a no aplica!!")>
     <TestCase(2, "El nombre del usuario debe ser un valor diferente a no aplica!!")>
