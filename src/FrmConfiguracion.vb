@@ -147,8 +147,8 @@ Public Class FrmConfiguracion
     End Sub
 
     Private Sub FrmConfiguracion_Load(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles MyBase.Load
+        Dim sConn As OleDbConnection = Nothing
         Try
-            Dim sConn As OleDbConnection
             Dim oCommandBuilder As OleDbCommandBuilder
 
             sConn = New OleDbConnection()
@@ -175,6 +175,8 @@ Public Class FrmConfiguracion
                 Call CargarDatos()
             End If
         Catch ex As Exception
+            ' Fill can throw after Open; the connection is closed before the error is shown.
+            If sConn IsNot Nothing Then sConn.Close()
             MsgBox(ex.Message)
 
         Finally
