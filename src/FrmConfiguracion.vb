@@ -151,7 +151,6 @@ Public Class FrmConfiguracion
         Try
             Dim oCommandBuilder As OleDbCommandBuilder
 
-            sConn = New OleDbConnection()
             ' The Jet 4.0 provider is only available to 32-bit processes. The path is fixed.
             sConn = New OleDbConnection("Provider=Microsoft.Jet.OLEDB.4.0;Data Source=C:\FacturaElectronica\CONFIGURACION.MDB;")
 

@@ -6,9 +6,6 @@ Namespace Global.System.Data.OleDb
     Public Class OleDbConnection
         Friend ReadOnly Connection As New Global.Mono.Data.Sqlite.SqliteConnection()
 
-        Public Sub New()
-        End Sub
-
         Public Sub New(ByVal connectionString As String)
             Dim source As String = Global.System.Text.RegularExpressions.Regex.Match(connectionString, "Data Source=(?:[A-Za-z]:)?\\?([^;]*)").Groups(1).Value
             source = Global.System.IO.Path.Combine(Global.System.IO.Directory.GetCurrentDirectory(), source.Replace("\"c, "/"c))
